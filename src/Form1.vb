@@ -635,6 +635,15 @@ ERRRRRRR:
     End Sub
 
     ''' <summary>
+    ''' ホットキーを登録し、WM_HOTKEY が運ぶ値（下位ワードに修飾キー、上位ワードにキー）を lParam に返す
+    ''' </summary>
+    Private Sub RegisterHotKey(ByVal hWnd As IntPtr, ByVal key As Keys, ByVal modifiers As KeyModifiers, ByRef id As Integer, ByRef lParam As IntPtr)
+        id = 1
+        lParam = New IntPtr((key << 16) Or modifiers)
+        RegisterHotKey(hWnd, id, modifiers, key)
+    End Sub
+
+    ''' <summary>
     ''' These values match MOD_ALT, MOD_CONTROL and MOD_SHIFT. Alt Or Control is 3.
     ''' </summary>
     <Flags()> _
