@@ -32,6 +32,7 @@ int GetPrivateProfileStringA(const char *section, const char *key, const char *d
     if (f) {
         while (fgets(line, sizeof line, f)) {
             p = trim(line);
+            if (strncmp(p, "\xEF\xBB\xBF", 3) == 0) p += 3; /* UTF-8 BOM, as Mono's Encoding.Default writes */
             if (*p == '[') {
                 if ((eq = strchr(p, ']')) != NULL) *eq = '\0';
                 in_section = strcasecmp(trim(p + 1), section) == 0;
