@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' テストから、プログラムが起動する時と同じ順でフォームを動かすための手順
 ''' </summary>

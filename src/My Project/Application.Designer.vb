@@ -1,6 +1,3 @@
-Option Strict On
-Option Explicit On
-
 Namespace My
 
     'メモ: このファイルは自動生成されました。直接変更しないでください。変更したり、
