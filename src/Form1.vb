@@ -287,8 +287,8 @@ Public Class Form1
         If xFOLDERDELETE = 1 Then
 
 
-            ' Each array holds up to 201 names (indexes 0 to 200), counting the "." and ".."
-            ' entries that Dir returns.
+            ' Each array starts with 201 slots (indexes 0 to 200) and grows when more names come,
+            ' counting the "." and ".." entries that Dir returns.
             Dim DDirA(200)
             Dim DDirB(200)
             Dim dwTemp
@@ -302,14 +302,15 @@ Public Class Form1
                 ' Dir with the Directory attribute also returns ordinary files, so each name is
                 ' checked again here.
                 If (GetAttr(dwTemp & remTemp) And FileAttribute.Directory) = FileAttribute.Directory Then
+                    If cntTemp > UBound(DDirA) Then ReDim Preserve DDirA(cntTemp)
                     DDirA(cntTemp) = remTemp
                     cntTemp = cntTemp + 1
                 End If
                 remTemp = Dir()
             Loop
 
-            ' All 201 slots are walked. Unused slots are empty and fail the Len test.
-            For intTemp = 0 To 200
+            ' All slots are walked. Unused slots are empty and fail the Len test.
+            For intTemp = 0 To UBound(DDirA)
                 If Len(DDirA(intTemp)) >= 1 And DDirA(intTemp) <> ".." And DDirA(intTemp) <> "." Then
                     ' A folder is treated as empty when this lookup finds no file. The delete is
                     ' recursive, so anything the lookup did not match is removed with the folder.
@@ -324,13 +325,14 @@ Public Class Form1
             cntTemp = 0
             Do Until remTemp = ""
                 If (GetAttr(dwTemp & remTemp) And FileAttribute.Directory) = FileAttribute.Directory Then
+                    If cntTemp > UBound(DDirB) Then ReDim Preserve DDirB(cntTemp)
                     DDirB(cntTemp) = remTemp
                     cntTemp = cntTemp + 1
                 End If
                 remTemp = Dir()
             Loop
 
-            For intTemp = 0 To 200
+            For intTemp = 0 To UBound(DDirB)
                 If Len(DDirB(intTemp)) >= 1 And DDirB(intTemp) <> ".." And DDirB(intTemp) <> "." Then
                     If Dir(Application.StartupPath & "\" & "最近使ったファイル（日付別）\" & DDirB(intTemp) & "\" & "*.*", FileAttribute.Normal) = "" Then
                         System.IO.Directory.Delete(Application.StartupPath & "\" & "最近使ったファイル（日付別）\" & DDirB(intTemp), True)

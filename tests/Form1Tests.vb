@@ -43,6 +43,9 @@ Public Class Form1Tests
         Dim dated As String = Fresh("最近使ったファイル（日付別）")
         Directory.CreateDirectory(Path.Combine(recent, "empty"))
         Directory.CreateDirectory(Path.Combine(dated, "20260101"))
+        For day As Integer = 1 To 250 ' 日付別フォルダが 201 を超えてたまっても消せる
+            Directory.CreateDirectory(Path.Combine(dated, Today.AddDays(-day).ToString("yyyyMMdd")))
+        Next
         Dim kept1 As String = Touch(Path.Combine(recent, "full", "a.lnk"))
         Dim kept2 As String = Touch(Path.Combine(dated, "20260102", "a.lnk"))
 
@@ -52,6 +55,7 @@ Public Class Form1Tests
         Assert.False(Directory.Exists(Path.Combine(dated, "20260101")))
         Assert.True(File.Exists(kept1))
         Assert.True(File.Exists(kept2))
+        Assert.Single(Directory.GetDirectories(dated))
     End Sub
 
     <Fact>
