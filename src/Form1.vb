@@ -385,8 +385,8 @@ Public Class Form1
 
 
         ' This form is only the version dialog, so it stays hidden while the program runs from the
-        ' tray.
-        Me.Hide()
+        ' tray. Show makes it visible after Load, so the Hide is posted to run after that.
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
 
         Me.RegisterHotKey(Me.Handle, Keys.Space, KeyModifiers.Alt Or KeyModifiers.Control, id, lParam)
 

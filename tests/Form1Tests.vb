@@ -13,6 +13,8 @@ Public Class Form1Tests
         For Each name As String In {"最近使ったファイル", "最近使ったファイル（日付別）", "マイ ショートカット"}
             Assert.True(Directory.Exists(Path.Combine(Application.StartupPath, name)), name)
         Next
+        Application.DoEvents()
+        Assert.False(My.Forms.Form1.Visible)
         Assert.True(My.Forms.Form4.Visible)
         Assert.Equal(0.5, My.Forms.Form4.Opacity, 2)
         Assert.True(My.Forms.SplashScreen1.Visible)
