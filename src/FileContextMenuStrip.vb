@@ -205,6 +205,7 @@ Public Class FileContextMenuStrip
         End If
 
         Me.Items.Add(Menuset)
+        RemoveHandler Menuset.Click, AddressOf Menuset_Click
         AddHandler Menuset.Click, AddressOf Menuset_Click
 
         xSenser = New ToolStripSeparator
@@ -217,6 +218,7 @@ Public Class FileContextMenuStrip
             Menuend.Image = Nothing
         End If
         Me.Items.Add(Menuend)
+        RemoveHandler Menuend.Click, AddressOf Menuend_Click
         AddHandler Menuend.Click, AddressOf Menuend_Click
 
         'カーソルを元に戻す
@@ -373,6 +375,9 @@ Public Class FileContextMenuStrip
                 'イメージをアイコンに変換する
                 Dim sysIcon As Icon = Drawing.Icon.FromHandle(fi.hIcon)
                 MenuItem.Image = sysIcon.ToBitmap
+                'アイコンのハンドルを破棄する
+                sysIcon.Dispose()
+                DestroyIcon(fi.hIcon)
 
             End If
 
@@ -605,6 +610,9 @@ Public Class FileContextMenuStrip
        ByRef psfi As SHFILEINFO, _
        ByVal cbFileInfo As Integer, _
        ByVal uFlags As Integer) As IntPtr
+
+    'API関数DestroyIconの宣言
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     '関連付けされているアプリケーション情報の取得 
     Public Declare Function FindExecutable Lib "shell32.dll" _
