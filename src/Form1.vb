@@ -139,6 +139,7 @@ Public Class Form1
             '多重起動されていればメッセージを出す
             MsgBox("多重起動はできません。")
             Application.Exit()
+            Exit Sub
             'Process.GetProcessesByName(...)の配列の添え字が0ならば、
             '多重起動されていない
         End If
