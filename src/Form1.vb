@@ -85,10 +85,10 @@ Public Class Form1
                     Process.Start(menu.Name)
 
                 Catch ex As Exception
-                    Dim enehantye As String
-                    enehantye = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, menu.Name)
+                    Dim errorMessage As String
+                    errorMessage = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, menu.Name)
 
-                    MessageBox.Show(enehantye, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(errorMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
 
                 End Try
@@ -97,10 +97,10 @@ Public Class Form1
                     Process.Start(menu.Name)
 
                 Catch ex As Exception
-                    Dim enehantye As String
-                    enehantye = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, menu.Name)
+                    Dim errorMessage As String
+                    errorMessage = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, menu.Name)
 
-                    MessageBox.Show(enehantye, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(errorMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
 
                 End Try
@@ -111,10 +111,10 @@ Public Class Form1
                     Process.Start(menu.Name)
 
                 Catch ex As Exception
-                    Dim enehantye As String
-                    enehantye = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, menu.Name)
+                    Dim errorMessage As String
+                    errorMessage = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, menu.Name)
 
-                    MessageBox.Show(enehantye, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(errorMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
 
                 End Try
@@ -400,7 +400,7 @@ Public Class Form1
     Private Sub filesort()
         ' Any error ends the whole pass. error.txt is recreated each time and holds only the last
         ' message.
-        On Error GoTo ERRRRRRR
+        On Error GoTo ErrorHandler
         Dim FileName
 
         Dim FlDir As String
@@ -522,7 +522,7 @@ NextFile:
             FileName = Dir()
         Loop
         Exit Sub
-ERRRRRRR:
+ErrorHandler:
         Dim paName As String
         Dim st1 As System.IO.StreamWriter
 
@@ -611,10 +611,10 @@ ERRRRRRR:
                     System.IO.File.Delete(xName)
 
                 Catch ex As Exception
-                    Dim enehantye As String
-                    enehantye = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, xName)
+                    Dim errorMessage As String
+                    errorMessage = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, xName)
 
-                    MessageBox.Show(enehantye, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(errorMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
 
                 End Try
@@ -622,10 +622,10 @@ ERRRRRRR:
                 Try
                     System.IO.Directory.Delete(xName, True)
                 Catch ex As Exception
-                    Dim enehantye As String
-                    enehantye = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, xName)
+                    Dim errorMessage As String
+                    errorMessage = String.Format("{0}{1}ファイル名:{2}", ex.Message, vbCrLf, xName)
 
-                    MessageBox.Show(enehantye, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(errorMessage, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Finally
 
                 End Try
