@@ -241,44 +241,40 @@ Public Class Form1
         End Select
 
         '不必要なショートカットを削除する
-        Dim enehantyehantye As String
-        Dim now As DateTime
         '---------------------------------------------------------------
         '消えたファイルの部分削除
         '---------------------------------------------------------------
-        enehantyehantye = System.Environment.GetFolderPath(System.Environment.SpecialFolder.StartMenu)
-        Dim outlook As String
+        Dim recentFolder As String
         '最近使ったファイル
-        outlook = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Recent)
+        recentFolder = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Recent)
 
         ' TimeSpan.Days counts whole days only. With a limit of 30, a shortcut 30 days and 23
         ' hours old gives 30 and is kept, while one 31 days old is deleted. Subfolders are
         ' searched too.
         If xFILEDELETE = 1 Then
-            now = DateTime.Now
-            Dim url As String
-            For Each url In System.IO.Directory.GetFiles(Application.StartupPath & "\最近使ったファイル", "*.lnk", System.IO.SearchOption.AllDirectories)
-                Dim nowA As New DateTime
-                nowA = DateTime.Now
-                Dim nowB As New DateTime
-                nowB = System.IO.File.GetLastWriteTime(url)
-                Dim nowC As TimeSpan
-                nowC = nowA.Subtract(nowB)
-                If nowC.Days > xFILEDELETEDAY Then
-                    System.IO.File.Delete(url)
+            Dim recentShortcut As String
+            For Each recentShortcut In System.IO.Directory.GetFiles(Application.StartupPath & "\最近使ったファイル", "*.lnk", System.IO.SearchOption.AllDirectories)
+                Dim currentTime As New DateTime
+                currentTime = DateTime.Now
+                Dim lastWriteTime As New DateTime
+                lastWriteTime = System.IO.File.GetLastWriteTime(recentShortcut)
+                Dim age As TimeSpan
+                age = currentTime.Subtract(lastWriteTime)
+                If age.Days > xFILEDELETEDAY Then
+                    System.IO.File.Delete(recentShortcut)
                 End If
             Next
 
-            Dim url2 As String
-            For Each url2 In System.IO.Directory.GetFiles(Application.StartupPath & "\最近使ったファイル（日付別）", "*.lnk", System.IO.SearchOption.AllDirectories)
-                Dim nowA As New DateTime
-                nowA = DateTime.Now
-                Dim nowB As New DateTime
-                nowB = System.IO.File.GetLastWriteTime(url2)
-                Dim nowC As TimeSpan
-                nowC = nowA.Subtract(nowB)
-                If nowC.Days > xFILEDELETEDAY Then
-                    System.IO.File.Delete(url2)
+            Dim datedShortcut As String
+            For Each datedShortcut In System.IO.Directory.GetFiles(Application.StartupPath & "\最近使ったファイル（日付別）", "*.lnk", System.IO.SearchOption.AllDirectories)
+                Dim currentTime As New DateTime
+                currentTime = DateTime.Now
+                Dim lastWriteTime As New DateTime
+                lastWriteTime = System.IO.File.GetLastWriteTime(datedShortcut)
+                Dim age As TimeSpan
+                age = currentTime.Subtract(lastWriteTime)
+                If age.Days > xFILEDELETEDAY Then
+                    System.IO.File.Delete(datedShortcut)
                 End If
             Next
         End If
@@ -344,7 +340,7 @@ Public Class Form1
         '消えたファイルの部分削除
         '--------------------------------------
 
-        FileSystemWatcher1.Path = outlook
+        FileSystemWatcher1.Path = recentFolder
         ' The watcher reports on the UI thread because SynchronizingObject is this form.
         FileSystemWatcher1.EnableRaisingEvents = True
 
