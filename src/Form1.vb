@@ -401,12 +401,8 @@ Public Class Form1
 
         Dim FlDir As String
 
-        Dim ssamu As String
-
         FlDir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Recent)
 
-
-        ssamu = System.Environment.GetFolderPath(System.Environment.SpecialFolder.StartMenu)
 
         ' Dir keeps its position globally. No other Dir call may run before the Dir() at NextFile,
         ' or the enumeration restarts.
@@ -425,10 +421,8 @@ Public Class Form1
 
             '次のコードはファイル関連付けの情報を取得してます。
             Dim ReturnValue As Long
-            Dim sDir As String
             Dim lpResult As New System.Text.StringBuilder(255)
 
-            sDir = CStr(Environ("windir"))
             ReturnValue = FindExecutable(targetPath, Nothing, lpResult)
 
             ' FindExecutable returns more than 32 on success. Any other value deletes the shortcut
