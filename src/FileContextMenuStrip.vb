@@ -14,7 +14,7 @@ Public Class FileContextMenuStrip
     ''' When it is 1, file captions drop the extension and may get the date layout chosen by
     ''' xKOUSINKATA.
     ''' </summary>
-    Private xx
+    Private inRecentFiles
     'メンバ変数の宣言(rootDirectory)
     Private _RootDirectory As String
     Private WithEvents MenuItem As New ToolStripMenuItem
@@ -50,22 +50,17 @@ Public Class FileContextMenuStrip
     ''' </summary>
     Private Sub FileContextMenuStrip_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Opening
 
-        Dim xStr As String
         Dim item As String
         Dim MySep1 As ToolStripSeparator
         Dim MySep2 As ToolStripSeparator
         Dim MySep As ToolStripSeparator
-        Dim xx As String
-        Dim xSenser As ToolStripSeparator
-        Dim xMenu As ToolStripMenuItem
+        Dim xSeparator As ToolStripSeparator
         Dim i As Object
 
-        Dim xSTARTMENU As String
         Dim xFAVORITES As String
         Dim xDESKTOP As String
         Dim xMUDOCU As String
 
-        xSTARTMENU = Environment.GetFolderPath(Environment.SpecialFolder.StartMenu)
         xFAVORITES = Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
         xDESKTOP = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         xMUDOCU = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
@@ -152,8 +147,8 @@ Public Class FileContextMenuStrip
                 End If
             Next
 
-            xSenser = New ToolStripSeparator
-            Me.Items.Add(xSenser)
+            xSeparator = New ToolStripSeparator
+            Me.Items.Add(xSeparator)
 
         End If
 
@@ -170,8 +165,8 @@ Public Class FileContextMenuStrip
                 End If
             Next
 
-            xSenser = New ToolStripSeparator
-            Me.Items.Add(xSenser)
+            xSeparator = New ToolStripSeparator
+            Me.Items.Add(xSeparator)
 
         End If
 
@@ -194,8 +189,6 @@ Public Class FileContextMenuStrip
         MySep = New ToolStripSeparator
         Me.Items.Add(MySep)
 
-        xMenu = New ToolStripMenuItem
-
         '*****
         '設定
         If xMENUICON = 1 Then
@@ -208,8 +201,8 @@ Public Class FileContextMenuStrip
         RemoveHandler Menuset.Click, AddressOf Menuset_Click
         AddHandler Menuset.Click, AddressOf Menuset_Click
 
-        xSenser = New ToolStripSeparator
-        Me.Items.Add(xSenser)
+        xSeparator = New ToolStripSeparator
+        Me.Items.Add(xSeparator)
 
         '終了
         If xMENUICON = 1 Then
@@ -254,15 +247,15 @@ Public Class FileContextMenuStrip
             '（日付別）
             If Mi.Name.Contains(Application.StartupPath & "\最近使ったファイル（日付別）") Then
                 ' The plain folder's path is a prefix of the dated folder's path, so the outer
-                ' Contains is true for both. This inner check keeps the dated list at 0, and xx is
-                ' 1 only for the plain folder and paths under it.
-                xx = 0
+                ' Contains is true for both. This inner check keeps the dated list at 0, and
+                ' inRecentFiles is 1 only for the plain folder and paths under it.
+                inRecentFiles = 0
             Else
-                xx = 1
+                inRecentFiles = 1
             End If
         Else
             '通常記述
-            xx = 0
+            inRecentFiles = 0
         End If
 
         'フォルダを開く
@@ -355,9 +348,6 @@ Public Class FileContextMenuStrip
         On Error Resume Next
         Dim MenuItem As New ToolStripMenuItem
 
-        Dim Wname As String
-        Wname = xPath  '最近使ったファイルのタイトル変換用
-
         'アイコン
         If xMENUICON = 1 Then
 
@@ -366,7 +356,7 @@ Public Class FileContextMenuStrip
             Dim fi As New SHFILEINFO()
 
             'ディレクトリのアイコンのイメージを取得する
-            Dim hImg As IntPtr = SHGetFileInfo(xPath.ToString(), 0, fi,
+            Dim hImg As IntPtr = SHGetFileInfo(xPath, 0, fi,
                                                  System.Runtime.InteropServices.Marshal.SizeOf(fi),
                                                  SHGFI_ICON Or SHGFI_SMALLICON)
 
@@ -449,7 +439,7 @@ Public Class FileContextMenuStrip
         ElseIf System.IO.File.Exists(xPath) Then
 
             '一覧で最終更新日時Enableの場合
-            If xx = 1 Then
+            If inRecentFiles = 1 Then
                 If xKOUSINBI = 1 Then
                     Select Case xKOUSINKATA
                         Case 0
@@ -468,8 +458,8 @@ Public Class FileContextMenuStrip
                     MenuItem.Text = System.IO.Path.GetFileName(xPath).Substring(0, System.IO.Path.GetFileName(xPath).Length - 4)
                 End If
             Else
-                ' With xx 0, only .lnk and .url files lose their extension. Other files show their
-                ' full name.
+                ' With inRecentFiles 0, only .lnk and .url files lose their extension. Other files
+                ' show their full name.
                 If System.IO.Path.GetFileName(xPath).Substring((System.IO.Path.GetFileName(xPath).Length - 3), 3).ToUpper = "LNK" Or System.IO.Path.GetFileName(xPath).Substring((System.IO.Path.GetFileName(xPath).Length - 3), 3).ToUpper = "URL" Then
                     MenuItem.Text = System.IO.Path.GetFileName(xPath).Substring(0, System.IO.Path.GetFileName(xPath).Length - 4)
                 Else
@@ -477,10 +467,8 @@ Public Class FileContextMenuStrip
                 End If
             End If
 
-            Dim Tpath As String
             Dim sh As Object
             Dim objLink As Object
-            Dim xIp As Object
 
             Dim xTooltipMessage As String
             xTooltipMessage = ""
@@ -500,7 +488,6 @@ Public Class FileContextMenuStrip
                         xTooltipMessage = objLink.TargetPath.ToString & vbCrLf
                     End If
 
-                    Dim xinfo As New System.IO.FileInfo(xPath)
                     MenuItem.ToolTipText = xTooltipMessage & "更新日:" & System.IO.File.GetLastWriteTime(xPath)
 
 
@@ -568,15 +555,15 @@ Public Class FileContextMenuStrip
     ''' </summary>
     Private Function LastDirectryName(ByVal Path As String) As String
 
-        Dim West As String = System.IO.Path.DirectorySeparatorChar
+        Dim Separator As String = System.IO.Path.DirectorySeparatorChar
         Dim FName() As String
-        Dim MaxView As Integer
+        Dim LastIndex As Integer
 
-        FName = Split(Path, West)
+        FName = Split(Path, Separator)
         ' The last piece after the separator is returned: "C:\a\b" gives "b", and a trailing
         ' separator gives "".
-        MaxView = UBound(FName)
-        LastDirectryName = FName(MaxView)
+        LastIndex = UBound(FName)
+        LastDirectryName = FName(LastIndex)
 
     End Function
 
